@@ -34,6 +34,10 @@ Partial Public Class MYFORM
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         Me.MYPICTURE.Image.Save(Me.MYSAVEDIALOG.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+        If Err.Number <> 0 Then
+            Cursor = System.Windows.Forms.Cursors.Default
+            Exit Sub
+        End If
         Me.INFOTEXT.Text = " Bitmap gespeichert "
 
         MYGDI.LöscheBitMap(0)
@@ -61,7 +65,13 @@ Partial Public Class MYFORM
 
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-        MyImage = New System.Drawing.Bitmap(Image.FromFile(MYOPENDIALOG.FileName))
+        Dim MyDatei As Image = Image.FromFile(MYOPENDIALOG.FileName)
+        MyImage = New System.Drawing.Bitmap(MyDatei)
+        MyDatei.Dispose()
+        If Err.Number <> 0 Then
+            Cursor = System.Windows.Forms.Cursors.Default
+            Exit Sub
+        End If
         MYPICTURE.Image = MyImage
 
         MYGDI.NeueBitMap(0, MyImage.Width, MyImage.Height, False)

@@ -20,13 +20,29 @@ Public Class ShadowBitMapMakerTests
         Return (From Y In Enumerable.Range(0, Bild.Height) From X In Enumerable.Range(0, Bild.Width) Select Bild.GetPixel(X, Y).ToArgb()).ToArray()
     End Function
 
-    ' The calls of MYFORM.LOADBUTTON_Click, in its order.
-    Private Shared Sub Convert(ByVal MYGDI As cGDI, ByVal MyImage As Bitmap)
-        MYGDI.NeueBitMap(0, MyImage.Width, MyImage.Height, False)
-        MYGDI.CopyPixelBitsMaps(MyImage, 0, 0, MYGDI.GetGrafikBitMap(0), 0, 0, MYGDI.BitMapBreite(0), MYGDI.BitMapHöhe(0), False)
-        MYGDI.FillPixelBitsMaps(MYGDI.GetGrafikBitMap(0), Color.FromArgb(10, 10, 10), 0, 0, MYGDI.BitMapBreite(0), MYGDI.BitMapHöhe(0), True)
-        MYGDI.CopyPixelBitsMaps(MYGDI.GetGrafikBitMap(0), 0, 0, MyImage, 0, 0, MYGDI.BitMapBreite(0), MYGDI.BitMapHöhe(0), False)
+    ' Clicks Knopf on the form and answers the file dialog it opens with Datei, as a user types it in.
+    Private Shared Sub Wähle(ByVal Form As MYFORM, ByVal Knopf As String, ByVal Datei As String)
+        Dim Uhr As New Timer With {.Interval = 100}
+        AddHandler Uhr.Tick, Sub()
+                                 Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(Offen) Offen IsNot Form)
+                                 If Dialog Is Nothing Then Exit Sub
+                                 Uhr.Stop()
+                                 Dialog.Controls.OfType(Of ComboBox)().First(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Datei
+                                 Dialog.AcceptButton.PerformClick()
+                             End Sub
+        Uhr.Start()
+        CType(Form.Controls.Find(Knopf, True)(0), Button).PerformClick()
+        Uhr.Dispose()
     End Sub
+
+    ' The same folder each time, and kept: Mono's file dialog first opens the last folder it was given.
+    Private Shared Function Ordner() As String
+        Dim Pfad As String = IO.Path.Combine(IO.Path.GetTempPath(), "ShadowBitMapMakerTests")
+        If IO.Directory.Exists(Pfad) Then IO.Directory.Delete(Pfad, True)
+        IO.Directory.CreateDirectory(Pfad)
+        Figur().Save(IO.Path.Combine(Pfad, "figur.bmp"), Imaging.ImageFormat.Bmp)
+        Return Pfad
+    End Function
 
     <Fact>
     Public Sub Start_MakesMainFormWithIcon()
@@ -39,34 +55,33 @@ Public Class ShadowBitMapMakerTests
     End Sub
 
     <Fact>
-    Public Sub Convert_TurnsFigureIntoShadowOnBlack()
-        Dim MYGDI As New cGDI()
-        Dim MyImage As Bitmap = Figur()
-        MYGDI.Aktiviere(320, 200)
-        Convert(MYGDI, MyImage)
-        Assert.Equal({Schwarz, Schatten, Schwarz, Schatten, Schwarz, Schatten}, Pixel(MyImage))
-        MYGDI.DeAktiviere()
+    Public Sub Convert_TurnsFigureIntoShadowOnBlack_AlsoAfterAFileThatIsNoBitmap()
+        Dim Pfad As String = Ordner()
+        IO.File.WriteAllText(IO.Path.Combine(Pfad, "kaputt.bmp"), "kein Bild")
+        Using Form As New MYFORM()
+            Form.Show()
+            Wähle(Form, "LOADBUTTON", IO.Path.Combine(Pfad, "kaputt.bmp"))
+            Wähle(Form, "LOADBUTTON", IO.Path.Combine(Pfad, "figur.bmp"))
+            Assert.Equal({Schwarz, Schatten, Schwarz, Schatten, Schwarz, Schatten}, Pixel(CType(Form.Controls.Find("MYPICTURE", True)(0), PictureBox).Image))
+            Form.Close()
+        End Using
     End Sub
 
     <Fact>
-    Public Sub Save_WritesBmpAndFreesSlotForNextConvert()
-        Dim MYGDI As New cGDI()
-        Dim MyImage As Bitmap = Figur()
-        Dim Datei As String = IO.Path.GetTempFileName()
-        MYGDI.Aktiviere(320, 200)
-        Convert(MYGDI, MyImage)
-        MyImage.Save(Datei, Imaging.ImageFormat.Bmp)
-        MYGDI.LöscheBitMap(0)
-        Assert.Null(MYGDI.GetGrafikBitMap(0))
-        Using Gelesen As New Bitmap(Datei)
-            Assert.Equal(Pixel(MyImage), Pixel(Gelesen))
+    Public Sub Save_WritesBmpAlsoAfterAFailedSave_ThenAllowsTheNextConvert()
+        Dim Pfad As String = Ordner()
+        Using Form As New MYFORM()
+            Form.Show()
+            Wähle(Form, "LOADBUTTON", IO.Path.Combine(Pfad, "figur.bmp"))
+            Wähle(Form, "SAVEBUTTON", IO.Path.Combine(Pfad, "fehlt", "schatten.bmp"))
+            Wähle(Form, "SAVEBUTTON", IO.Path.Combine(Pfad, "schatten.bmp"))
+            Using Gelesen As New Bitmap(IO.Path.Combine(Pfad, "schatten.bmp"))
+                Assert.Equal({Schwarz, Schatten, Schwarz, Schatten, Schwarz, Schatten}, Pixel(Gelesen))
+            End Using
+            Wähle(Form, "LOADBUTTON", IO.Path.Combine(Pfad, "figur.bmp"))
+            Assert.Equal(" Bitmap convertiert ", Form.Controls.Find("INFOTEXT", True)(0).Text)
+            Form.Close()
         End Using
-        IO.File.Delete(Datei)
-
-        MyImage = Figur()
-        Convert(MYGDI, MyImage)
-        Assert.Equal({Schwarz, Schatten, Schwarz, Schatten, Schwarz, Schatten}, Pixel(MyImage))
-        MYGDI.DeAktiviere()
     End Sub
 
     <Fact>
