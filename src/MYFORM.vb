@@ -60,7 +60,7 @@ Partial Public Class MYFORM
         If Loaded = True Then Exit Sub
 
         If MYOPENDIALOG.ShowDialog() <> DialogResult.OK Then Exit Sub
-        'Wenn MyOpenDialog.FileName "" möchte dann
+        'Wenn MyOpenDialog.FileName "" ist, dann abbrechen
         If MYOPENDIALOG.FileName = "" Then Exit Sub
 
         Cursor = System.Windows.Forms.Cursors.WaitCursor
